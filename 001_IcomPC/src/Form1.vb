@@ -32,8 +32,7 @@ Public Class Form1
 
         povel_2b(2) = &HFE
 
-        ' vfo_a, vfo_b and povel_2b take the transceiver address only here; later changes of
-        ' NumericUpDown11 reach only bajts, which reads it again before each send.
+        ' Nastav_com copies later changes of NumericUpDown11 into vfo_a, vfo_b and povel_2b.
         bajts(3) = Convert.ToByte(NumericUpDown11.Value)
         vfo_a(3) = Convert.ToByte(NumericUpDown11.Value)
         vfo_b(3) = Convert.ToByte(NumericUpDown11.Value)
@@ -134,6 +133,9 @@ Public Class Form1
         SerialPort1.PortName = TextBox3.Text
         Dim baudz As Integer = CInt(TextBox4.Text)
         SerialPort1.BaudRate = baudz
+        vfo_a(3) = Convert.ToByte(NumericUpDown11.Value)
+        vfo_b(3) = Convert.ToByte(NumericUpDown11.Value)
+        povel_2b(3) = Convert.ToByte(NumericUpDown11.Value)
     End Sub
 
 
@@ -238,7 +240,7 @@ Public Class Form1
         bajts(11) = &HFD
 
         ' vfo_b goes out first on the port still open from Povel_Read_F, then the frequency frame,
-        ' then vfo_a, then whatever two-byte command povel_2b last held (split on after start).
+        ' then vfo_a, then split on (Split_ON).
         SerialPort1.Write(vfo_b, 1, 11)    'pote vfo b do vfo a
         SerialPort1.Close()
         SerialPort1.Open()
@@ -251,7 +253,7 @@ Public Class Form1
         SerialPort1.Open()
         SerialPort1.Close()
         SerialPort1.Open()
-        SerialPort1.Write(povel_2b, 1, 11)    'pote zpet vfo b
+        Split_ON()
         Timer1.Enabled = False              ' vypni casovac
 
         SerialPort1.Close()
@@ -333,8 +335,6 @@ Public Class Form1
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
-        ' vfo_a(6) keeps &HA0 after this, so later VFO A presses and the sync sequence send 07 A0
-        ' instead of 07 00.
         vfo_a(5) = &H7                                      ' VFO A=B
         vfo_a(6) = &HA0
         SerialPort1.Close()
@@ -342,6 +342,7 @@ Public Class Form1
         TextBox1.Text = "A=B: " + Str(vfo_a(2)) + ", " + Str(vfo_a(3)) + ", " + Str(vfo_a(4)) + ", " + Str(vfo_a(5)) + ", " + Str(vfo_a(6))
         SerialPort1.Write(vfo_a, 1, 7)
         SerialPort1.Close()
+        vfo_a(6) = &H0
     End Sub
 
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click

@@ -898,6 +898,9 @@ namespace Icom_sync
 			SerialPort1.PortName = TextBox3.Text;
 			int baudRate = Conversions.ToInteger(TextBox4.Text);
 			SerialPort1.BaudRate = baudRate;
+			vfo_a[3] = Convert.ToByte(NumericUpDown11.Value);
+			vfo_b[3] = Convert.ToByte(NumericUpDown11.Value);
+			split_on[3] = Convert.ToByte(NumericUpDown11.Value);
 		}
 
 		private void Posli_bajty()
