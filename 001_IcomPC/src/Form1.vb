@@ -18,6 +18,7 @@ Public Class Form1
     Dim vfo_a(11) As Byte
     Dim vfo_b(11) As Byte
     Dim povel_2b(11) As Byte
+    Dim cekani As Integer           'intervals Timer1_Tick has waited for the reply
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         bajts(1) = &HFE              'nastav fixni preambule a pri zapnuti nastav i adresu tcvr
@@ -32,7 +33,8 @@ Public Class Form1
 
         povel_2b(2) = &HFE
 
-        ' Nastav_com copies later changes of NumericUpDown11 into vfo_a, vfo_b and povel_2b.
+        ' NumericUpDown11_ValueChanged copies later changes of the address into vfo_a, vfo_b and
+        ' povel_2b.
         bajts(3) = Convert.ToByte(NumericUpDown11.Value)
         vfo_a(3) = Convert.ToByte(NumericUpDown11.Value)
         vfo_b(3) = Convert.ToByte(NumericUpDown11.Value)
@@ -133,6 +135,9 @@ Public Class Form1
         SerialPort1.PortName = TextBox3.Text
         Dim baudz As Integer = CInt(TextBox4.Text)
         SerialPort1.BaudRate = baudz
+    End Sub
+
+    Private Sub NumericUpDown11_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown11.ValueChanged
         vfo_a(3) = Convert.ToByte(NumericUpDown11.Value)
         vfo_b(3) = Convert.ToByte(NumericUpDown11.Value)
         povel_2b(3) = Convert.ToByte(NumericUpDown11.Value)
@@ -201,6 +206,7 @@ Public Class Form1
         ' Nastav_com closes the port; Posli_bajty reopens it and leaves it open for Timer1_Tick.
         Nastav_com()
         Povel_Read_F()
+        cekani = 0
         Timer1.Enabled = True
     End Sub
 
@@ -219,11 +225,19 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Runs one interval (50 ms) after Sync sent the read request, then disables itself, so each
+    ''' Runs every interval (50 ms) after Sync sent the read request until the eleven-byte reply is
+    ''' buffered, or goes on with what came after 20 intervals; then it disables itself, so each
     ''' Sync runs this sequence once.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Dim i As Integer = 1
+        ' Disabled first, so a port that fails below does not fail again every interval.
+        Timer1.Enabled = False              ' vypni casovac
+        cekani += 1
+        If SerialPort1.BytesToRead < 11 AndAlso cekani < 20 Then
+            Timer1.Enabled = True
+            Exit Sub
+        End If
         ' Called twice, so later bytes overwrite earlier ones at the same positions.
         For i = 1 To 1 + 1
             Cti_serial()
@@ -241,20 +255,19 @@ Public Class Form1
 
         ' vfo_b goes out first on the port still open from Povel_Read_F, then the frequency frame,
         ' then vfo_a, then split on (Split_ON).
-        SerialPort1.Write(vfo_b, 1, 11)    'pote vfo b do vfo a
+        SerialPort1.Write(vfo_b, 1, 7)    'pote vfo b do vfo a
         SerialPort1.Close()
         SerialPort1.Open()
         SerialPort1.Write(bajts, 1, 11)    'nacti kmitocet
 
         SerialPort1.Close()
         SerialPort1.Open()
-        SerialPort1.Write(vfo_a, 1, 11)    'pote zpet vfo b
+        SerialPort1.Write(vfo_a, 1, 7)    'pote zpet vfo b
         SerialPort1.Close()
         SerialPort1.Open()
         SerialPort1.Close()
         SerialPort1.Open()
         Split_ON()
-        Timer1.Enabled = False              ' vypni casovac
 
         SerialPort1.Close()
 
@@ -266,7 +279,7 @@ Public Class Form1
         povel_2b(6) = &H1
         SerialPort1.Close()
         SerialPort1.Open()
-        SerialPort1.Write(povel_2b, 1, 11)
+        SerialPort1.Write(povel_2b, 1, 7)
         SerialPort1.Close()
     End Sub
 

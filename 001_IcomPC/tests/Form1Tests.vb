@@ -69,6 +69,11 @@ Public Class Form1Tests
                       "FE FE 58 E0 05 90 78 56 50 00 FD", "FE FE 58 E0 07 00 FD", "FE FE 58 E0 0F 01 FD"},
                      radio.Frames("FE FE E0 58 03 90 78 56 34 12 FD"))
         Assert.Equal("SYNC Dusimplex TX:  18,  52,  86,  120,  144", form.Controls("TextBox1").Text)
+        ' A reply that comes in two parts is read whole, not the first part alone.
+        Click("Button4")
+        Assert.Equal({"FE FE 58 E0 03 FD", "FE FE 58 E0 07 01 FD", "FE FE 58 E0 05 10 32 54 50 00 FD",
+                      "FE FE 58 E0 07 00 FD", "FE FE 58 E0 0F 01 FD"},
+                     radio.Frames("FE FE E0 58 03 10", "32 54 76 98 FD"))
     End Sub
 
     <Theory>
@@ -106,10 +111,10 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub After_the_address_changes_and_Set_COM_every_frame_goes_to_the_new_address()
+    Public Sub After_the_address_changes_every_frame_goes_to_the_new_address()
         Click("Button1")
         CType(form.Controls("NumericUpDown11"), NumericUpDown).Value = &H5E
-        Click("Button1", "Button2", "Button3", "Button5", "Button6", "Button7", "Button8", "Button9", "Button10",
+        Click("Button2", "Button3", "Button5", "Button6", "Button7", "Button8", "Button9", "Button10",
               "Button11", "Button12", "Button13", "Button14", "Button15", "Button16", "Button4")
         Dim frames = radio.Frames("FE FE E0 5E 03 00 00 75 32 04 FD")
         Assert.Equal(19, frames.Length)

@@ -23,25 +23,32 @@ Public NotInheritable Class Radio
     ''' <summary>
     ''' Lets the form run (its timer too) until no byte comes for 200 ms, and returns the CI-V
     ''' frames that came, in hex, without the bytes that follow each FD. With a reply, it first
-    ''' reads what came without letting the form run, then answers.
+    ''' reads what came without letting the form run, then answers; the rest of the answer, if any,
+    ''' comes after the form has run for 100 ms.
     ''' </summary>
-    Public Function Frames(Optional reply As String = Nothing) As String()
+    Public Function Frames(Optional reply As String = Nothing, Optional rest As String = Nothing) As String()
         Dim hex As New StringBuilder()
         If reply IsNot Nothing Then
             Thread.Sleep(200)
             ReadAll(hex)
-            Dim bytes = reply.Split(" "c).Select(Function(b) Convert.ToByte(b, 16)).ToArray()
-            other.Write(bytes, 0, bytes.Length)
+            Write(reply)
             Thread.Sleep(50)
         End If
-        Dim quiet = 0
+        Dim quiet = 0, pumped = 0
         While quiet < 10
             Application.DoEvents()
             Thread.Sleep(20)
+            pumped += 1
+            If pumped = 5 AndAlso rest IsNot Nothing Then Write(rest)
             quiet = If(ReadAll(hex), 0, quiet + 1)
         End While
         Return Regex.Matches(hex.ToString(), "FE FE (?:[0-9A-F]{2} )*?FD").Cast(Of Match)().Select(Function(m) m.Value).ToArray()
     End Function
+
+    Private Sub Write(hex As String)
+        Dim bytes = hex.Split(" "c).Select(Function(b) Convert.ToByte(b, 16)).ToArray()
+        other.Write(bytes, 0, bytes.Length)
+    End Sub
 
     Private Function ReadAll(hex As StringBuilder) As Boolean
         Dim any = other.BytesToRead > 0

@@ -104,6 +104,8 @@ namespace Icom_sync
 
 		private byte[] split_on;
 
+		private int cekani;
+
 		private static List<WeakReference> __ENCList = new List<WeakReference>();
 
 		public Form1()
@@ -966,6 +968,7 @@ namespace Icom_sync
 		{
 			Nastav_com();
 			Povel_Read_F();
+			cekani = 0;
 			Timer1.Enabled = true;
 		}
 
@@ -1008,6 +1011,15 @@ namespace Icom_sync
 		{
 			checked
 			{
+				// Waits for the whole eleven-byte reply, at most 20 intervals; the timer is off
+				// first, so a port that fails below does not fail again every interval.
+				Timer1.Enabled = false;
+				cekani++;
+				if (SerialPort1.BytesToRead < 11 && cekani < 20)
+				{
+					Timer1.Enabled = true;
+					return;
+				}
 				int num = 1;
 				int num2;
 				int num3;
@@ -1027,19 +1039,18 @@ namespace Icom_sync
 				bajts[9] = 80;
 				bajts[10] = 0;
 				bajts[11] = 253;
-				SerialPort1.Write(vfo_b, 1, 11);
+				SerialPort1.Write(vfo_b, 1, 7);
 				SerialPort1.Close();
 				SerialPort1.Open();
 				SerialPort1.Write(bajts, 1, 11);
 				SerialPort1.Close();
 				SerialPort1.Open();
-				SerialPort1.Write(vfo_a, 1, 11);
+				SerialPort1.Write(vfo_a, 1, 7);
 				SerialPort1.Close();
 				SerialPort1.Open();
 				SerialPort1.Close();
 				SerialPort1.Open();
-				SerialPort1.Write(split_on, 1, 11);
-				Timer1.Enabled = false;
+				SerialPort1.Write(split_on, 1, 7);
 				SerialPort1.Close();
 			}
 		}

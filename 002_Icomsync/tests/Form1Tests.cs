@@ -85,6 +85,10 @@ namespace Icom_sync.Tests
 			Assert.Equal(new[] { "FE FE 58 E0 03 FD", "FE FE 58 E0 07 01 FD", "FE FE 58 E0 05 90 78 56 50 00 FD",
 				"FE FE 58 E0 07 00 FD", "FE FE 58 E0 0F 01 FD" }, radio.Frames("FE FE E0 58 03 90 78 56 34 12 FD"));
 			Assert.Equal("Sync:  18,  52,  86,  120,  144", form.Controls["TextBox1"].Text);
+			// A reply that comes in two parts is read whole, not the first part alone.
+			Click("Button4");
+			Assert.Equal(new[] { "FE FE 58 E0 03 FD", "FE FE 58 E0 07 01 FD", "FE FE 58 E0 05 10 32 54 50 00 FD",
+				"FE FE 58 E0 07 00 FD", "FE FE 58 E0 0F 01 FD" }, radio.Frames("FE FE E0 58 03 10", "32 54 76 98 FD"));
 		}
 
 		[Fact]

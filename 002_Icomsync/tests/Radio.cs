@@ -36,25 +36,32 @@ namespace Icom_sync.Tests
 		/// <summary>
 		/// Lets the form run (its timer too) until no byte comes for 200 ms, and returns the CI-V
 		/// frames that came, in hex, without the bytes that follow each FD. With a reply, it first
-		/// reads what came without letting the form run, then answers.
+		/// reads what came without letting the form run, then answers; the rest of the answer, if
+		/// any, comes after the form has run for 100 ms.
 		/// </summary>
-		public string[] Frames(string reply = null)
+		public string[] Frames(string reply = null, string rest = null)
 		{
 			var hex = new StringBuilder();
 			if (reply != null)
 			{
 				Thread.Sleep(200);
 				ReadAll(hex);
-				byte[] bytes = reply.Split(' ').Select(b => Convert.ToByte(b, 16)).ToArray();
-				other.Write(bytes, 0, bytes.Length);
+				Write(reply);
 				Thread.Sleep(50);
 			}
-			for (int quiet = 0; quiet < 10; quiet = ReadAll(hex) ? 0 : quiet + 1)
+			for (int quiet = 0, pumped = 0; quiet < 10; quiet = ReadAll(hex) ? 0 : quiet + 1)
 			{
 				Application.DoEvents();
 				Thread.Sleep(20);
+				if (++pumped == 5 && rest != null) Write(rest);
 			}
 			return Regex.Matches(hex.ToString(), "FE FE (?:[0-9A-F]{2} )*?FD").Cast<Match>().Select(m => m.Value).ToArray();
+		}
+
+		private void Write(string hex)
+		{
+			byte[] bytes = hex.Split(' ').Select(b => Convert.ToByte(b, 16)).ToArray();
+			other.Write(bytes, 0, bytes.Length);
 		}
 
 		private bool ReadAll(StringBuilder hex)
