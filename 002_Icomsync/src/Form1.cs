@@ -1,7 +1,6 @@
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
-using System.Collections.Generic;
 using System.ComponentModel;
 using System.Diagnostics;
 using System.Drawing;
@@ -11,7 +10,6 @@ using System.Windows.Forms;
 
 namespace Icom_sync 
 {
-	[DesignerGenerated()]
 	public class Form1 : Form
 	{
 		private IContainer components;
@@ -106,60 +104,14 @@ namespace Icom_sync
 
 		private int cekani;
 
-		private static List<WeakReference> __ENCList = new List<WeakReference>();
-
 		public Form1()
 		{
 			base.Load += new EventHandler(Form1_Load);
-			__ENCAddToList(this);
 			bajts = new byte[12];
 			vfo_a = new byte[12];
 			vfo_b = new byte[12];
 			split_on = new byte[12];
 			InitializeComponent();
-		}
-
-		[DebuggerNonUserCode()]
-		private static void __ENCAddToList(object value)
-		{
-			checked
-			{
-				int num;
-				int num2;
-				lock (__ENCList)
-				{
-					if (__ENCList.Count == __ENCList.Capacity)
-					{
-						int num3 = 0;
-						num2 = 0;
-						int num4 = __ENCList.Count - 1;
-						int num5 = num2;
-						while (true)
-						{
-							int num6 = num5;
-							num = num4;
-							if (num6 > num)
-							{
-								break;
-							}
-							WeakReference weakReference = __ENCList[num2];
-							if (weakReference.IsAlive)
-							{
-								if (num2 != num3)
-								{
-									__ENCList[num3] = __ENCList[num2];
-								}
-								num3++;
-							}
-							num2++;
-							num5 = num2;
-						}
-						__ENCList.RemoveRange(num3, __ENCList.Count - num3);
-						__ENCList.Capacity = __ENCList.Count;
-					}
-					__ENCList.Add(new WeakReference(RuntimeHelpers.GetObjectValue(value)));
-				}
-			}
 		}
 
 		[DebuggerNonUserCode()]
