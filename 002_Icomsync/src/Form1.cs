@@ -117,19 +117,16 @@ namespace Icom_sync
 		[DebuggerNonUserCode()]
 		protected override void Dispose(bool disposing)
 		{
-			checked
+			try
 			{
-				try
+				if (disposing && components != null)
 				{
-					if (disposing && components != null)
-					{
-						components.Dispose();
-					}
+					components.Dispose();
 				}
-				finally
-				{
-					base.Dispose(disposing);
-				}
+			}
+			finally
+			{
+				base.Dispose(disposing);
 			}
 		}
 
@@ -763,86 +760,77 @@ namespace Icom_sync
 			vfo_a[2] = 254;
 			vfo_b[2] = 254;
 			split_on[2] = 254;
-			checked
-			{
-				bajts[3] = Convert.ToByte(NumericUpDown11.Value);
-				vfo_a[3] = Convert.ToByte(NumericUpDown11.Value);
-				vfo_b[3] = Convert.ToByte(NumericUpDown11.Value);
-				split_on[3] = Convert.ToByte(NumericUpDown11.Value);
-				bajts[4] = 224;
-				vfo_a[4] = 224;
-				vfo_b[4] = 224;
-				split_on[4] = 224;
-				bajts[5] = 5;
-				vfo_a[5] = 7;
-				vfo_a[6] = 0;
-				vfo_b[5] = 7;
-				vfo_b[6] = 1;
-				split_on[5] = 15;
-				split_on[6] = 1;
-				bajts[11] = 253;
-				vfo_a[7] = 253;
-				vfo_b[7] = 253;
-				split_on[7] = 253;
-			}
+			bajts[3] = Convert.ToByte(NumericUpDown11.Value);
+			vfo_a[3] = Convert.ToByte(NumericUpDown11.Value);
+			vfo_b[3] = Convert.ToByte(NumericUpDown11.Value);
+			split_on[3] = Convert.ToByte(NumericUpDown11.Value);
+			bajts[4] = 224;
+			vfo_a[4] = 224;
+			vfo_b[4] = 224;
+			split_on[4] = 224;
+			bajts[5] = 5;
+			vfo_a[5] = 7;
+			vfo_a[6] = 0;
+			vfo_b[5] = 7;
+			vfo_b[6] = 1;
+			split_on[5] = 15;
+			split_on[6] = 1;
+			bajts[11] = 253;
+			vfo_a[7] = 253;
+			vfo_b[7] = 253;
+			split_on[7] = 253;
 		}
 
 		private void Vyssi_rad()
 		{
-			checked
-			{
-				b0 = b2;
-				Zaklad();
-				b2 = b0;
-				b0 = b4;
-				Zaklad();
-				b4 = b0;
-				b0 = b6;
-				Zaklad();
-				b6 = b0;
-				b0 = b8;
-				Zaklad();
-				b8 = b0;
-			}
+			b0 = b2;
+			Zaklad();
+			b2 = b0;
+			b0 = b4;
+			Zaklad();
+			b4 = b0;
+			b0 = b6;
+			Zaklad();
+			b6 = b0;
+			b0 = b8;
+			Zaklad();
+			b8 = b0;
 		}
 
 		private void Zaklad()
 		{
-			checked
+			switch (b0)
 			{
-				switch (b0)
-				{
-				case 0:
-					b0 = 0;
-					break;
-				case 1:
-					b0 = 16;
-					break;
-				case 2:
-					b0 = 32;
-					break;
-				case 3:
-					b0 = 48;
-					break;
-				case 4:
-					b0 = 64;
-					break;
-				case 5:
-					b0 = 80;
-					break;
-				case 6:
-					b0 = 96;
-					break;
-				case 7:
-					b0 = 112;
-					break;
-				case 8:
-					b0 = 128;
-					break;
-				case 9:
-					b0 = 144;
-					break;
-				}
+			case 0:
+				b0 = 0;
+				break;
+			case 1:
+				b0 = 16;
+				break;
+			case 2:
+				b0 = 32;
+				break;
+			case 3:
+				b0 = 48;
+				break;
+			case 4:
+				b0 = 64;
+				break;
+			case 5:
+				b0 = 80;
+				break;
+			case 6:
+				b0 = 96;
+				break;
+			case 7:
+				b0 = 112;
+				break;
+			case 8:
+				b0 = 128;
+				break;
+			case 9:
+				b0 = 144;
+				break;
 			}
 		}
 
@@ -866,54 +854,48 @@ namespace Icom_sync
 
 		private void Nastavuj()
 		{
-			checked
+			bajts[3] = Convert.ToByte(NumericUpDown11.Value);
+			b1 = Convert.ToByte(NumericUpDown1.Value);
+			b2 = Convert.ToByte(NumericUpDown2.Value);
+			b3 = Convert.ToByte(NumericUpDown3.Value);
+			b4 = Convert.ToByte(NumericUpDown4.Value);
+			b5 = Convert.ToByte(NumericUpDown5.Value);
+			b6 = Convert.ToByte(NumericUpDown6.Value);
+			b7 = Convert.ToByte(NumericUpDown7.Value);
+			b8 = Convert.ToByte(NumericUpDown8.Value);
+			b9 = 0;
+			Vyssi_rad();
+			bajts[6] = (byte)(b8 + b9);
+			bajts[7] = (byte)(b6 + b7);
+			bajts[8] = (byte)(b4 + b5);
+			bajts[9] = (byte)(b2 + b3);
+			bajts[10] = b1;
+			string[] obj = new string[10]
 			{
-				bajts[3] = Convert.ToByte(NumericUpDown11.Value);
-				b1 = Convert.ToByte(NumericUpDown1.Value);
-				b2 = Convert.ToByte(NumericUpDown2.Value);
-				b3 = Convert.ToByte(NumericUpDown3.Value);
-				b4 = Convert.ToByte(NumericUpDown4.Value);
-				b5 = Convert.ToByte(NumericUpDown5.Value);
-				b6 = Convert.ToByte(NumericUpDown6.Value);
-				b7 = Convert.ToByte(NumericUpDown7.Value);
-				b8 = Convert.ToByte(NumericUpDown8.Value);
-				b9 = 0;
-				Vyssi_rad();
-				bajts[6] = (byte)(unchecked((uint)b8) + (uint)b9);
-				bajts[7] = (byte)(unchecked((uint)b6) + (uint)b7);
-				bajts[8] = (byte)(unchecked((uint)b4) + (uint)b5);
-				bajts[9] = (byte)(unchecked((uint)b2) + (uint)b3);
-				bajts[10] = b1;
-				string[] obj = new string[10]
-				{
-			"Set: ",
-			Conversion.Str(bajts[10]),
-			", ",
-			Conversion.Str(bajts[9]),
-			", ",
-			Conversion.Str(bajts[8]),
-			", ",
-			Conversion.Str(bajts[7]),
-			", ",
-			Conversion.Str(bajts[6])
-				};
-				TextBox1.Text = string.Concat(obj);
-				Posli_bajty();
-			}
+		"Set: ",
+		Conversion.Str(bajts[10]),
+		", ",
+		Conversion.Str(bajts[9]),
+		", ",
+		Conversion.Str(bajts[8]),
+		", ",
+		Conversion.Str(bajts[7]),
+		", ",
+		Conversion.Str(bajts[6])
+			};
+			TextBox1.Text = string.Concat(obj);
+			Posli_bajty();
 		}
 
 		private void Povel_Read_F()
 		{
-			checked
-			{
-				bajts[1] = 254;
-				bajts[2] = 254;
-				bajts[3] = Convert.ToByte(NumericUpDown11.Value);
-				bajts[4] = 224;
-				bajts[5] = 3;
-				bajts[6] = 253;
-				Posli_bajty();
-			}
+			bajts[1] = 254;
+			bajts[2] = 254;
+			bajts[3] = Convert.ToByte(NumericUpDown11.Value);
+			bajts[4] = 224;
+			bajts[5] = 3;
+			bajts[6] = 253;
+			Posli_bajty();
 		}
 
 		private void Sync()
@@ -926,85 +908,79 @@ namespace Icom_sync
 
 		private void Cti_serial()
 		{
-			checked
+			int num = 1;
+			int num2;
+			int num3;
+			do
 			{
-				int num = 1;
-				int num2;
-				int num3;
-				do
+				if (SerialPort1.BytesToRead > 0)
 				{
-					if (SerialPort1.BytesToRead > 0)
-					{
-						bajts[num] = (byte)SerialPort1.ReadByte();
-					}
-					num++;
-					num2 = num;
-					num3 = 11;
+					bajts[num] = (byte)SerialPort1.ReadByte();
 				}
-				while (num2 <= num3);
-				string[] obj = new string[10]
-				{
-					"Sync: ",
-					Conversion.Str(bajts[10]),
-					", ",
-					Conversion.Str(bajts[9]),
-					", ",
-					Conversion.Str(bajts[8]),
-					", ",
-					Conversion.Str(bajts[7]),
-					", ",
-					Conversion.Str(bajts[6])
-				};
-				TextBox1.Text = string.Concat(obj);
+				num++;
+				num2 = num;
+				num3 = 11;
 			}
+			while (num2 <= num3);
+			string[] obj = new string[10]
+			{
+				"Sync: ",
+				Conversion.Str(bajts[10]),
+				", ",
+				Conversion.Str(bajts[9]),
+				", ",
+				Conversion.Str(bajts[8]),
+				", ",
+				Conversion.Str(bajts[7]),
+				", ",
+				Conversion.Str(bajts[6])
+			};
+			TextBox1.Text = string.Concat(obj);
 		}
 
 		private void Timer1_Tick(object sender, EventArgs e)
 		{
-			checked
+			// Waits for the whole eleven-byte reply, at most 20 intervals; the timer is off
+			// first, so a port that fails below does not fail again every interval.
+			Timer1.Enabled = false;
+			cekani++;
+			if (SerialPort1.BytesToRead < 11 && cekani < 20)
 			{
-				// Waits for the whole eleven-byte reply, at most 20 intervals; the timer is off
-				// first, so a port that fails below does not fail again every interval.
-				Timer1.Enabled = false;
-				cekani++;
-				if (SerialPort1.BytesToRead < 11 && cekani < 20)
-				{
-					Timer1.Enabled = true;
-					return;
-				}
-				int num = 1;
-				int num2;
-				int num3;
-				do
-				{
-					Cti_serial();
-					num++;
-					num2 = num;
-					num3 = 2;
-				}
-				while (num2 <= num3);
-				bajts[1] = 254;
-				bajts[2] = 254;
-				bajts[3] = Convert.ToByte(NumericUpDown11.Value);
-				bajts[4] = 224;
-				bajts[5] = 5;
-				bajts[9] = 80;
-				bajts[10] = 0;
-				bajts[11] = 253;
-				SerialPort1.Write(vfo_b, 1, 7);
-				SerialPort1.Close();
-				SerialPort1.Open();
-				SerialPort1.Write(bajts, 1, 11);
-				SerialPort1.Close();
-				SerialPort1.Open();
-				SerialPort1.Write(vfo_a, 1, 7);
-				SerialPort1.Close();
-				SerialPort1.Open();
-				SerialPort1.Close();
-				SerialPort1.Open();
-				SerialPort1.Write(split_on, 1, 7);
-				SerialPort1.Close();
+				Timer1.Enabled = true;
+				return;
 			}
+			int num = 1;
+			int num2;
+			int num3;
+			do
+			{
+				Cti_serial();
+				num++;
+				num2 = num;
+				num3 = 2;
+			}
+			while (num2 <= num3);
+			bajts[1] = 254;
+			bajts[2] = 254;
+			bajts[3] = Convert.ToByte(NumericUpDown11.Value);
+			bajts[4] = 224;
+			bajts[5] = 5;
+			bajts[9] = 80;
+			bajts[10] = 0;
+			bajts[11] = 253;
+			SerialPort1.Write(vfo_b, 1, 7);
+			SerialPort1.Close();
+			SerialPort1.Open();
+			SerialPort1.Write(bajts, 1, 11);
+			SerialPort1.Close();
+			SerialPort1.Open();
+			SerialPort1.Write(vfo_a, 1, 7);
+			SerialPort1.Close();
+			SerialPort1.Open();
+			SerialPort1.Close();
+			SerialPort1.Open();
+			SerialPort1.Write(split_on, 1, 7);
+			SerialPort1.Close();
 		}
 
 		private void Button1_Click(object sender, EventArgs e)
@@ -1025,27 +1001,24 @@ namespace Icom_sync
 
 		private void Button3_Click(object sender, EventArgs e)
 		{
-			checked
+			SerialPort1.Close();
+			SerialPort1.Open();
+			string[] obj = new string[10]
 			{
-				SerialPort1.Close();
-				SerialPort1.Open();
-				string[] obj = new string[10]
-				{
-					"vfo A: ",
-					Conversion.Str(vfo_a[2]),
-					", ",
-					Conversion.Str(vfo_a[3]),
-					", ",
-					Conversion.Str(vfo_a[4]),
-					", ",
-					Conversion.Str(vfo_a[5]),
-					", ",
-					Conversion.Str(vfo_a[6])
-				};
-				TextBox1.Text = string.Concat(obj);
-				SerialPort1.Write(vfo_a, 1, 7);
-				SerialPort1.Close();
-			}
+				"vfo A: ",
+				Conversion.Str(vfo_a[2]),
+				", ",
+				Conversion.Str(vfo_a[3]),
+				", ",
+				Conversion.Str(vfo_a[4]),
+				", ",
+				Conversion.Str(vfo_a[5]),
+				", ",
+				Conversion.Str(vfo_a[6])
+			};
+			TextBox1.Text = string.Concat(obj);
+			SerialPort1.Write(vfo_a, 1, 7);
+			SerialPort1.Close();
 		}
 
 		private void Button5_Click(object sender, EventArgs e)
