@@ -908,20 +908,13 @@ namespace Icom_sync
 
 		private void Cti_serial()
 		{
-			int num = 1;
-			int num2;
-			int num3;
-			do
+			for (int i = 1; i <= 11; i++)
 			{
 				if (SerialPort1.BytesToRead > 0)
 				{
-					bajts[num] = (byte)SerialPort1.ReadByte();
+					bajts[i] = (byte)SerialPort1.ReadByte();
 				}
-				num++;
-				num2 = num;
-				num3 = 11;
 			}
-			while (num2 <= num3);
 			string[] obj = new string[10]
 			{
 				"Sync: ",
@@ -949,17 +942,10 @@ namespace Icom_sync
 				Timer1.Enabled = true;
 				return;
 			}
-			int num = 1;
-			int num2;
-			int num3;
-			do
+			for (int i = 1; i <= 2; i++)
 			{
 				Cti_serial();
-				num++;
-				num2 = num;
-				num3 = 2;
 			}
-			while (num2 <= num3);
 			bajts[1] = 254;
 			bajts[2] = 254;
 			bajts[3] = Convert.ToByte(NumericUpDown11.Value);
