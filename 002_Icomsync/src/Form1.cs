@@ -870,20 +870,7 @@ namespace Icom_sync
 			bajts[8] = (byte)(b4 + b5);
 			bajts[9] = (byte)(b2 + b3);
 			bajts[10] = b1;
-			string[] obj = new string[10]
-			{
-		"Set: ",
-		Conversion.Str(bajts[10]),
-		", ",
-		Conversion.Str(bajts[9]),
-		", ",
-		Conversion.Str(bajts[8]),
-		", ",
-		Conversion.Str(bajts[7]),
-		", ",
-		Conversion.Str(bajts[6])
-			};
-			TextBox1.Text = string.Concat(obj);
+			TextBox1.Text = "Set: " + Conversion.Str(bajts[10]) + ", " + Conversion.Str(bajts[9]) + ", " + Conversion.Str(bajts[8]) + ", " + Conversion.Str(bajts[7]) + ", " + Conversion.Str(bajts[6]);
 			Posli_bajty();
 		}
 
@@ -915,20 +902,7 @@ namespace Icom_sync
 					bajts[i] = (byte)SerialPort1.ReadByte();
 				}
 			}
-			string[] obj = new string[10]
-			{
-				"Sync: ",
-				Conversion.Str(bajts[10]),
-				", ",
-				Conversion.Str(bajts[9]),
-				", ",
-				Conversion.Str(bajts[8]),
-				", ",
-				Conversion.Str(bajts[7]),
-				", ",
-				Conversion.Str(bajts[6])
-			};
-			TextBox1.Text = string.Concat(obj);
+			TextBox1.Text = "Sync: " + Conversion.Str(bajts[10]) + ", " + Conversion.Str(bajts[9]) + ", " + Conversion.Str(bajts[8]) + ", " + Conversion.Str(bajts[7]) + ", " + Conversion.Str(bajts[6]);
 		}
 
 		private void Timer1_Tick(object sender, EventArgs e)
@@ -989,20 +963,7 @@ namespace Icom_sync
 		{
 			SerialPort1.Close();
 			SerialPort1.Open();
-			string[] obj = new string[10]
-			{
-				"vfo A: ",
-				Conversion.Str(vfo_a[2]),
-				", ",
-				Conversion.Str(vfo_a[3]),
-				", ",
-				Conversion.Str(vfo_a[4]),
-				", ",
-				Conversion.Str(vfo_a[5]),
-				", ",
-				Conversion.Str(vfo_a[6])
-			};
-			TextBox1.Text = string.Concat(obj);
+			TextBox1.Text = "vfo A: " + Conversion.Str(vfo_a[2]) + ", " + Conversion.Str(vfo_a[3]) + ", " + Conversion.Str(vfo_a[4]) + ", " + Conversion.Str(vfo_a[5]) + ", " + Conversion.Str(vfo_a[6]);
 			SerialPort1.Write(vfo_a, 1, 7);
 			SerialPort1.Close();
 		}
