@@ -215,7 +215,7 @@ Public Class Form1
         Dim i As Integer = 1
         ' Reads only bytes already buffered, without waiting; positions with no data keep their
         ' old contents.
-        For i = 1 To 1 + 10
+        For i = 1 To 11
             If SerialPort1.BytesToRead > 0 Then
                 bajts(i) = SerialPort1.ReadByte
             End If
@@ -239,7 +239,7 @@ Public Class Form1
             Exit Sub
         End If
         ' Called twice, so later bytes overwrite earlier ones at the same positions.
-        For i = 1 To 1 + 1
+        For i = 1 To 2
             Cti_serial()
         Next i
 
